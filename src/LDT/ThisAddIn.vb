@@ -16,16 +16,16 @@ Namespace LDT
 Partial Public NotInheritable Class ThisAddIn
     Inherits Microsoft.Office.Tools.AddInBase
 
-    Public Shared Publisher As String = ""
-    Public Shared ProductName As String = ""
-    Public Shared ProductVersion As String = ""
-    Public Shared PriorVersion As String = ""
+    Public Shared Publisher As String = "Security"
+    Public Shared ProductName As String = "LDT"
+    Public Shared ProductVersion As String = "1.0"
+    Public Shared PriorVersion As String = "0.9"
     Public Shared LGPVersion As String = ProductName
     Public Shared zCtrlSerial As String = ""
-    Public Shared LGProTemplate As String = ""
+    Public Shared LGProTemplate As String = "\LDT.dotm"
     Public Shared StartLDT As Boolean = False
-    Public Shared HKEY_LM As String = "" & Publisher
-    Public Shared HKEY_CU As String = "" & Publisher
+    Public Shared HKEY_LM As String = "HKEY_LOCAL_MACHINE\SOFTWARE\" & Publisher
+    Public Shared HKEY_CU As String = "HKEY_CURRENT_USER\Software\" & Publisher
     Public Shared HKEY_CU_Path As String = HKEY_CU & "\" & ProductName & "\" & ProductVersion
     Public Shared HKEY_CU_Prod As String = HKEY_CU & "\" & ProductName
     Public Shared HKEY_CU_ProdReg As String = HKEY_CU & "" & ProductVersion
@@ -36,9 +36,9 @@ Partial Public NotInheritable Class ThisAddIn
     Public Shared HKEY_CU_Office As String = ""
     Public Shared HKEY_CU_PPT As String = ""
     Public Shared ControlFreak As String = ""
-    Public Shared zCtrlFile As String = ""
+    Public Shared zCtrlFile As String = "\LDT.ctl"
     Public Shared gPrefFile As String = ""
-    Public Shared zWfile As String = ""
+    Public Shared zWfile As String = "\LDT.wrk"
     Public Shared ProEditorFile As String = ""
     Public Shared wApp As Word.Application
     Public Shared AllUserLib As String = Nothing
@@ -234,7 +234,7 @@ AchieveSynthesis, AchieveEvaluation, ActionVerbs, InstructionActivities As Strin
                     End If
                 End If
             End If
-            PLOA6MassNKApbcIDe.LicenseChecker.CheckLicense()
+            Licensing.LicenseChecker.CheckLicense()
             Exit Sub
             '============================================================================================================
         Catch ex As Exception
