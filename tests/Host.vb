@@ -12,6 +12,9 @@ Imports Xunit
 ''' starts with nothing (the test command gives the run a home of its own).
 ''' </summary>
 Friend Module Host
+    ''' <summary>What WriteLicenseFiles shows where it stops, at the COM class a hidden string names.</summary>
+    Friend Const WriteLicenseError As String = "WriteLicenseError23938Cannot create ActiveX component."
+
     Sub New()
         Dim setup As Process = Process.Start(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Setup.exe"))
         setup.WaitForExit()

@@ -5,7 +5,6 @@ Imports Microsoft.Win32
 Imports Xunit
 
 Public Class LicenceTests
-    Private Const WriteLicenseError As String = "WriteLicenseError23938Cannot create ActiveX component."
 
     ' The module takes Word's application from the loaded add-in when it is first touched: the add-in
     ' loads before a test's own code is compiled.

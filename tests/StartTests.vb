@@ -8,7 +8,6 @@ Imports Xunit
 Public Class StartTests
     Private Const DocumentsQuestion As String = "23054" & vbCrLf & vbCrLf & "{0}" & vbCrLf & vbCrLf & "22986"
     Private Const DesktopQuestion As String = "A shortcut to the LDT template has been added to the start menu.  Do you" & vbCrLf & "also want to add the shortcut to the desktop?"
-    Private Const WriteLicenseError As String = "WriteLicenseError23938Cannot create ActiveX component."
 
     <Fact>
     Public Sub FirstStartSetsUpTheUserAndAsksForTheTerms()
