@@ -1,7 +1,6 @@
 ' Stand-in for the product's installer, which is not here. It writes what the installer leaves and the
 ' add-in's start reads: the machine's registry values and the Program Files folders and files, with the
-' activation helper and the two assemblies it runs on among them. It writes no serial and no key
-' prefixes: the product stays a trial.
+' activation helper among them. It writes no serial and no key prefixes: the product stays a trial.
 Imports System.IO
 Imports LDT
 Imports Microsoft.Win32
@@ -47,11 +46,8 @@ Module Setup
         File.WriteAllText(pfMasters & licenceFile, linkId)
         File.WriteAllText(pfMasters & ThisAddIn.zWfile, "")
         File.WriteAllText(pfMasters & "\Templates" & ThisAddIn.LGProTemplate, "")
-        Dim helperFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFilesX86) & commonSubPath
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Helper.exe"), helperFolder & StringTable.GetString(23614), True)
-        For Each assembly As String In {"App.dll", "Interop.dll"}
-            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, assembly), helperFolder & assembly, True)
-        Next
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Helper.exe"),
+                  Environment.GetFolderPath(Environment.SpecialFolder.ProgramFilesX86) & commonSubPath & StringTable.GetString(23614), True)
         Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
     End Sub
 End Module
