@@ -20,7 +20,7 @@ Public Class StartTests
 
         Assert.Same(addIn, AddInHost.AddInHost.ThisAddIn)
         Assert.Equal(UserFolder, Registry.GetValue(ThisAddIn.HKEY_CU, "georgeDirectory", Nothing))
-        Assert.True(File.Exists(ThisAddIn.LGPMasters & "\Collection.lgp"))
+        Assert.True(File.Exists(ThisAddIn.LGPMasters & ThisAddIn.LGPWorking & "\Collection.lgp"))
         Assert.True(File.Exists(WordHost.Word.Options.DefaultFilePath(WdDefaultFilePath.wdUserTemplatesPath) & ThisAddIn.LGProTemplate))
         Assert.Contains("TargetPath=" & ThisAddIn.userTemplates & ThisAddIn.LGProTemplate, File.ReadAllLines(StartMenuShortcut))
         Assert.True(File.Exists(DesktopShortcut))
@@ -43,13 +43,27 @@ Public Class StartTests
     <Fact>
     Public Sub SecondStartAsksNothingAndKeepsTheUsersFiles()
         FirstStart()
-        File.WriteAllText(ThisAddIn.LGPMasters & "\Collection.lgp", "the user's collection")
+        File.WriteAllText(ThisAddIn.LGPMasters & ThisAddIn.LGPWorking & "\Collection.lgp", "the user's collection")
         Using dialogs As New Dialogs("key Escape")
             WordHost.Load()
             Assert.Equal({"Trial Terms"}, dialogs.Shown)
         End Using
 
-        Assert.Equal("the user's collection", File.ReadAllText(ThisAddIn.LGPMasters & "\Collection.lgp"))
+        Assert.Equal("the user's collection", File.ReadAllText(ThisAddIn.LGPMasters & ThisAddIn.LGPWorking & "\Collection.lgp"))
+    End Sub
+
+    <Fact>
+    Public Sub UpgradeSetsTheUsersFilesAsideAndTakesTheNewMasters()
+        FirstStart()
+        File.WriteAllText(ThisAddIn.LGPMasters & ThisAddIn.LGPWorking & "\Collection.lgp", "the user's collection")
+        Registry.SetValue(ThisAddIn.zAPPsCF, "Version", "0.9.0.0")
+        Using dialogs As New Dialogs("key Tab Return", "key Escape")
+            WordHost.Load()
+            Assert.Equal({DesktopQuestion, "Trial Terms"}, dialogs.Shown)
+        End Using
+
+        Assert.Equal("", File.ReadAllText(ThisAddIn.LGPMasters & ThisAddIn.LGPWorking & "\Collection.lgp"))
+        Assert.Equal("the user's collection", File.ReadAllText(ThisAddIn.LGPMasters & "\Empty_1\Collection.lgp"))
     End Sub
 
     <Fact>

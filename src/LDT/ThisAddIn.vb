@@ -111,7 +111,7 @@ Partial Public NotInheritable Class ThisAddIn
     Public Shared pfMstDefault As String = Nothing
     Public Shared userTemplates As String
     Public Shared LGPDefault As String = ResourceStrings.LGPDefaultDirectory() & "\"
-    Public Shared LGPWorking As String = ""
+    Public Shared LGPWorking As String = "\Working"
     Public Shared uPreflogoFile As String = System.Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\" & Publisher & "\" & ProductName & "\" & ProductVersion & ""
     Public Shared uPrefCopyright As String = ""
     Public Shared uPrefSlideSize As String = ""
@@ -389,14 +389,14 @@ AchieveSynthesis, AchieveEvaluation, ActionVerbs, InstructionActivities As Strin
             uCtrl11_CL = "Mastes\" & uPrefCollectionFile
             '*************************************************************************************************************
             'Set the paths to the H-Index Choices
-            AchieveKnowledge = LGPMasters & "H-Index\01-Knowledge\"
-            AchieveComprehension = LGPMasters & "H-Index\02-Comprehension\"
-            AchieveApplication = LGPMasters & "H-Index\03-Application\"
-            AchieveAnalysis = LGPMasters & "H-Index\04-Analysis\"
-            AchieveSynthesis = LGPMasters & "H-Index\05-Synthesis\"
-            AchieveEvaluation = LGPMasters & "H-Index\06-Evaluation\"
-            InstructionActivities = LGPMasters & "Instructional Activities\"
-            ActionVerbs = LGPMasters & "Action Verbs\"
+            AchieveKnowledge = LGPMasters & "\H-Index\01-Knowledge\"
+            AchieveComprehension = LGPMasters & "\H-Index\02-Comprehension\"
+            AchieveApplication = LGPMasters & "\H-Index\03-Application\"
+            AchieveAnalysis = LGPMasters & "\H-Index\04-Analysis\"
+            AchieveSynthesis = LGPMasters & "\H-Index\05-Synthesis\"
+            AchieveEvaluation = LGPMasters & "\H-Index\06-Evaluation\"
+            InstructionActivities = LGPMasters & "\Instructional Activities\"
+            ActionVerbs = LGPMasters & "\Action Verbs\"
             '==========================================================================================
             '[encript WordVersion Info String]
             '==========================================================================================
@@ -479,8 +479,8 @@ AchieveSynthesis, AchieveEvaluation, ActionVerbs, InstructionActivities As Strin
                     'Rename the old file and replace it with the latest file available on the PF_Masters
                     Do Until found
                         fcnt += 1
-                        If Not Directory.Exists(LGPMasters & "Empty_" & fcnt.ToString) Then
-                            FileIO.FileSystem.RenameDirectory(LGPMasters & "\Empty_", "Empty_" & fcnt.ToString)
+                        If Not Directory.Exists(LGPMasters & "\Empty_" & fcnt.ToString) Then
+                            FileIO.FileSystem.RenameDirectory(LGPMasters & LGPDefault, "Empty_" & fcnt.ToString)
                             found = True
                         End If
                     Loop
@@ -505,7 +505,7 @@ AchieveSynthesis, AchieveEvaluation, ActionVerbs, InstructionActivities As Strin
                     Do Until found
                         fcnt += 1
                         If Not Directory.Exists(LGPMasters & "\Empty_" & fcnt.ToString) Then
-                            FileIO.FileSystem.CopyDirectory(LGPMasters & "\Empty_", LGPMasters & "\Empty_" & fcnt.ToString)
+                            FileIO.FileSystem.CopyDirectory(LGPMasters & LGPWorking, LGPMasters & "\Empty_" & fcnt.ToString)
                             found = True
                         End If
                     Loop
