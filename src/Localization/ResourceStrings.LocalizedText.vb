@@ -7,7 +7,7 @@ Namespace Localization
         ''' both steps. A caller that needs the same text many times can keep it in a local
         ''' variable.
         ''' </summary>
-        Friend ReadOnly Property LocalizedText012() As String
+        Friend ReadOnly Property LocalizedText01() As String
             Get
                 ' The key is not passed to GetString. Lookup runs first, and only its result goes
                 ' to GetString, together with the culture field.
@@ -38,7 +38,7 @@ Namespace Localization
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText052() As String
+        Friend ReadOnly Property LocalizedText05() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(19274), _resourceCulture)
             End Get
@@ -50,25 +50,25 @@ Namespace Localization
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText072() As String
+        Friend ReadOnly Property LocalizedText07() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(19314), _resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText082() As String
+        Friend ReadOnly Property LocalizedText08() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(19336), _resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText092() As String
+        Friend ReadOnly Property LocalizedText09() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(19362), _resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText102() As String
+        Friend ReadOnly Property LocalizedText10() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(19384), _resourceCulture)
             End Get
@@ -108,13 +108,13 @@ Namespace Localization
         ''' Like the others, this property is read-only and Friend. Code outside the assembly cannot
         ''' reach the text, and no code can replace the value through this property.
         ''' </summary>
-        Friend ReadOnly Property LocalizedText162() As String
+        Friend ReadOnly Property LocalizedText16() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(19578), _resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText172() As String
+        Friend ReadOnly Property LocalizedText17() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(19632), _resourceCulture)
             End Get
@@ -126,13 +126,13 @@ Namespace Localization
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText192() As String
+        Friend ReadOnly Property LocalizedText19() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(19694), _resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText202() As String
+        Friend ReadOnly Property LocalizedText20() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(19734), _resourceCulture)
             End Get
@@ -168,31 +168,31 @@ Namespace Localization
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText262() As String
+        Friend ReadOnly Property LocalizedText26() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(19930), _resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText272() As String
+        Friend ReadOnly Property LocalizedText27() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(19958), _resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText282() As String
+        Friend ReadOnly Property LocalizedText28() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(20004), _resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText292() As String
+        Friend ReadOnly Property LocalizedText29() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(20034), _resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText302() As String
+        Friend ReadOnly Property LocalizedText30() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(20068), _resourceCulture)
             End Get
@@ -204,19 +204,19 @@ Namespace Localization
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText322() As String
+        Friend ReadOnly Property LocalizedText32() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(20124), _resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText332() As String
+        Friend ReadOnly Property LocalizedText33() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(20156), _resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText342() As String
+        Friend ReadOnly Property LocalizedText34() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(20194), _resourceCulture)
             End Get
@@ -228,7 +228,7 @@ Namespace Localization
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText362() As String
+        Friend ReadOnly Property LocalizedText36() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(20276), _resourceCulture)
             End Get
@@ -246,7 +246,7 @@ Namespace Localization
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText392() As String
+        Friend ReadOnly Property LocalizedText39() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(20378), _resourceCulture)
             End Get
@@ -258,7 +258,7 @@ Namespace Localization
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText412() As String
+        Friend ReadOnly Property LocalizedText41() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(20430), _resourceCulture)
             End Get
@@ -288,13 +288,13 @@ Namespace Localization
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText462() As String
+        Friend ReadOnly Property LocalizedText46() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(20598), _resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText472() As String
+        Friend ReadOnly Property LocalizedText47() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(20624), _resourceCulture)
             End Get
@@ -306,7 +306,7 @@ Namespace Localization
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText492() As String
+        Friend ReadOnly Property LocalizedText49() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(20690), _resourceCulture)
             End Get
@@ -336,7 +336,7 @@ Namespace Localization
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText542() As String
+        Friend ReadOnly Property LocalizedText54() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(20852), _resourceCulture)
             End Get
@@ -354,7 +354,7 @@ Namespace Localization
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText572() As String
+        Friend ReadOnly Property LocalizedText57() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(20946), _resourceCulture)
             End Get
@@ -372,19 +372,19 @@ Namespace Localization
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText602() As String
+        Friend ReadOnly Property LocalizedText60() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(21032), _resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText612() As String
+        Friend ReadOnly Property LocalizedText61() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(21056), _resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText622() As String
+        Friend ReadOnly Property LocalizedText62() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(21090), _resourceCulture)
             End Get
@@ -396,7 +396,7 @@ Namespace Localization
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText642() As String
+        Friend ReadOnly Property LocalizedText64() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(21152), _resourceCulture)
             End Get
@@ -408,31 +408,31 @@ Namespace Localization
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText662() As String
+        Friend ReadOnly Property LocalizedText66() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(21236), _resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText672() As String
+        Friend ReadOnly Property LocalizedText67() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(21278), _resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText682() As String
+        Friend ReadOnly Property LocalizedText68() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(21308), _resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText692() As String
+        Friend ReadOnly Property LocalizedText69() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(21338), _resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText702() As String
+        Friend ReadOnly Property LocalizedText70() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(21386), _resourceCulture)
             End Get
@@ -456,7 +456,7 @@ Namespace Localization
             End Get
         End Property
 
-        Friend ReadOnly Property LocalizedText742() As String
+        Friend ReadOnly Property LocalizedText74() As String
             Get
                 Return StringDecoder.GetString(ResourceKeys.StringTable.Lookup(21534), _resourceCulture)
             End Get
