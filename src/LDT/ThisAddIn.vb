@@ -403,9 +403,9 @@ AchieveSynthesis, AchieveEvaluation, ActionVerbs, InstructionActivities As Strin
 
             Dim APPsCrypt As String = GetProviderKey() ' Use this so we don't have to enter our password on every module
             Dim ProvidersDecrypt As New Simple3Des(APPsCrypt)
-            Dim DecryptedAppKey As String
-            DecryptedAppKey = ProvidersDecrypt.EncryptData(wApp.Version)
-            My.Computer.Registry.SetValue(HKEY_CU_Path, "Prov Key", DecryptedAppKey)
+            Dim EncryptedAppKey As String
+            EncryptedAppKey = ProvidersDecrypt.EncryptData(wApp.Version)
+            My.Computer.Registry.SetValue(HKEY_CU_Path, "Prov Key", EncryptedAppKey)
             '*************************************************************************************************************
             '--------------------------------------------------------------------------------------------
             'Use the decryption tool on the key prefix to match it to the user version
