@@ -853,19 +853,19 @@ errHandler1:
         Sub CreateEncryptedKeyFile()
             'Developer routine: encrypts a value with a chosen password and saves the result to a file.
             Dim zPlainText As String = InputBox(ResourceKeys.StringTable.GetString(25458), "", "")
-            Dim zString As String = InputBox(ResourceKeys.StringTable.GetString(25504), "", "")
-            Dim zCrypto As Simple3Des = New Simple3Des(zString)
-            Dim zInput As String = zCrypto.EncryptData(zPlainText)
-            MessageBox.Show(ResourceKeys.StringTable.GetString(25546) & zInput, ThisAddIn.LGPVersion, MessageBoxButtons.OK, MessageBoxIcon.Information)
-            My.Computer.FileSystem.WriteAllText(My.Computer.FileSystem.SpecialDirectories.MyDocuments & ResourceKeys.StringTable.GetString(25590), zInput, False)
+            Dim zPassword As String = InputBox(ResourceKeys.StringTable.GetString(25504), "", "")
+            Dim zCrypto As Simple3Des = New Simple3Des(zPassword)
+            Dim zCipherText As String = zCrypto.EncryptData(zPlainText)
+            MessageBox.Show(ResourceKeys.StringTable.GetString(25546) & zCipherText, ThisAddIn.LGPVersion, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            My.Computer.FileSystem.WriteAllText(My.Computer.FileSystem.SpecialDirectories.MyDocuments & ResourceKeys.StringTable.GetString(25590), zCipherText, False)
 
         End Sub
 
         Sub ReadEncryptedKeyFile()
             'Developer routine: decrypts the saved value with a chosen password.
             Dim zCipherText As String = My.Computer.FileSystem.ReadAllText(My.Computer.FileSystem.SpecialDirectories.MyDocuments & ResourceKeys.StringTable.GetString(25590))
-            Dim zString As String = InputBox(ResourceKeys.StringTable.GetString(25504), "", "")
-            Dim zCrypto As Simple3Des = New Simple3Des(zString)
+            Dim zPassword As String = InputBox(ResourceKeys.StringTable.GetString(25504), "", "")
+            Dim zCrypto As Simple3Des = New Simple3Des(zPassword)
             Try
                 Dim zOutput As String = zCrypto.DecryptData(zCipherText)
                 MessageBox.Show(ResourceKeys.StringTable.GetString(25624) & zOutput, ThisAddIn.LGPVersion, MessageBoxButtons.OK, MessageBoxIcon.Warning)
